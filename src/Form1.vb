@@ -12,7 +12,7 @@ Public Class Form1
         xc = 0
         xc2 = 0
         LinkLabel1.Text = "How About 3,000 More Channels?"
-        LinkLabel1.Links.Add(0, 0, "http://www.tvoffer.example/pctv.html")
+        LinkLabel1.Links.Add(0, LinkLabel1.Text.Length, "http://www.tvoffer.example/pctv.html")
         ListBox1.Items.Add("*** Select Channel ***")
         channels(xc) = ""
 
@@ -104,7 +104,7 @@ newsitelink:
         tempstring = Mid(tempstring, 7)
         LinkLabel1.Text = tempstring
         LinkLabel1.Links.Clear()
-        LinkLabel1.Links.Add(0, 0, tempstring2)
+        LinkLabel1.Links.Add(0, LinkLabel1.Text.Length, tempstring2)
 
     End Sub
 
