@@ -25,12 +25,14 @@ Public Class Form1Tests
 
     ' Shows Form1 with its feed served by the ChannelFeed stand-in, or unreachable when feed is Nothing.
     Private Sub ShowForm(Optional feed As String = Nothing)
-        Dim port As Integer = FreePort()
-        If feed IsNot Nothing Then
+        Dim port As Integer
+        If feed Is Nothing Then
+            port = FreePort()
+        Else
             File.WriteAllText(feedFile, feed)
             If feedPort = 0 Then
-                feedPort = port
-                Dim server As New Thread(Sub() ChannelFeed.Program.Main({port.ToString(), feedFile}))
+                feedPort = FreePort()
+                Dim server As New Thread(Sub() ChannelFeed.Program.Main({feedPort.ToString(), feedFile}))
                 server.IsBackground = True
                 server.Start()
                 Thread.Sleep(1000)
