@@ -145,8 +145,8 @@ newsitelink:
         ' Index 0 is the placeholder row, and -1 means nothing is selected.
         If tempstring <= 0 Then Exit Sub
 
-        ' The "3000more" row has no stream, and any URL containing "3000" is skipped too.
-        If InStr(channels(tempstring), "3000") <> 0 Then
+        ' The "3000more" row has no stream.
+        If channels(tempstring) = "3000more" Then
             Exit Sub
         End If
         AxWindowsMediaPlayer1.URL = channels(tempstring)
@@ -167,11 +167,13 @@ newsitelink:
             MyHTTPWReq = WebRequest.Create(SomeURL) ' Create the request.  
             MyHTTPWReq.KeepAlive = False
 
-            Dim theResponse As HttpWebResponse = DirectCast(MyHTTPWReq.GetResponse(), HttpWebResponse)
+            Using theResponse As HttpWebResponse = DirectCast(MyHTTPWReq.GetResponse(), HttpWebResponse)
 
-            Dim theReader As New StreamReader(theResponse.GetResponseStream)
+                Using theReader As New StreamReader(theResponse.GetResponseStream)
 
-            MyData = theReader.ReadToEnd()
+                    MyData = theReader.ReadToEnd()
+                End Using
+            End Using
         Catch ex As Exception
             ErrMsg = ex.Message
         End Try
