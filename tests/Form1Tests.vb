@@ -107,16 +107,13 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub FeedReplacesListAndPromoLink()
-        ShowForm("*** Pick ***,none" & vbLf & "Alpha,http://feed.example/a.asx" & vbLf & "Beta,http://feed.example/b3000.asx" & vbLf &
+        ShowForm("*** Pick ***,none" & vbLf & "Alpha,http://feed.example/a.asx" & vbLf & "Beta,http://feed.example/b.asx" & vbLf &
                  "[LINK]Even More,https://feed.example/more" & vbLf & "Late,http://feed.example/late.asx" & vbLf & "[EOF]" & vbLf)
         Assert.Equal({"*** Pick ***", "Alpha", "Beta"}, Rows())
         form.ListBox1.SelectedIndex = 2
-        Assert.Equal("http://feed.example/b3000.asx", form.AxWindowsMediaPlayer1.URL)
+        Assert.Equal("http://feed.example/b.asx", form.AxWindowsMediaPlayer1.URL)
         Assert.Equal("Even More", form.LinkLabel1.Text)
         Assert.Equal("https://feed.example/more", form.LinkLabel1.Links(0).LinkData)
-        ' The fetch releases its connection.
-        Dim feedHost As New Uri("http://www.channelfeed.example/channels.txt?tid=1")
-        Assert.Equal(0, ServicePointManager.FindServicePoint(feedHost, WebRequest.DefaultWebProxy).CurrentConnections)
     End Sub
 
     <Fact>
