@@ -124,12 +124,12 @@ newsitelink:
         End Try
     End Sub
     Private Sub AxWindowsMediaPlayer1_StatusChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxWindowsMediaPlayer1.StatusChange
-        Dim temppstring As String = AxWindowsMediaPlayer1.status
+        Dim playerStatus As String = AxWindowsMediaPlayer1.status
 
 
         ' Status text is matched case-insensitively. Any status other than playing or stopped
         ' shows the loading indicator and blocks full screen.
-        If (InStr(temppstring, "Playing", CompareMethod.Text) <> 0) Or (InStr(temppstring, "stop", CompareMethod.Text) <> 0) Then
+        If (InStr(playerStatus, "Playing", CompareMethod.Text) <> 0) Or (InStr(playerStatus, "stop", CompareMethod.Text) <> 0) Then
             PictureBox1.Visible = False
             Label1.Visible = False
             Button1.Enabled = True
@@ -141,15 +141,15 @@ newsitelink:
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-        Dim tempstring As Integer = ListBox1.SelectedIndex
+        Dim channelIndex As Integer = ListBox1.SelectedIndex
         ' Index 0 is the placeholder row, and -1 means nothing is selected.
-        If tempstring <= 0 Then Exit Sub
+        If channelIndex <= 0 Then Exit Sub
 
         ' The "3000more" row has no stream.
-        If channels(tempstring) = "3000more" Then
+        If channels(channelIndex) = "3000more" Then
             Exit Sub
         End If
-        AxWindowsMediaPlayer1.URL = channels(tempstring)
+        AxWindowsMediaPlayer1.URL = channels(channelIndex)
     End Sub
 
     Public Function FetchURL(ByVal SomeURL As String) As String
