@@ -5,8 +5,8 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim sbuf As String = ""
-        Dim tempstring As String = ""
-        Dim tempstring2 As String = ""
+        Dim entryName As String = ""
+        Dim entryURL As String = ""
         Dim xc As Integer
         Dim xc2 As Integer
         xc = 0
@@ -77,34 +77,34 @@ nextchan:
 
         xc = InStr(sbuf, ",")
         If xc = 0 Then Exit Sub
-        tempstring = Microsoft.VisualBasic.Left(sbuf, xc - 1)
+        entryName = Microsoft.VisualBasic.Left(sbuf, xc - 1)
         sbuf = Mid(sbuf, xc + 1)
 
         xc = InStr(sbuf, Chr(10))
         ' The last entry may omit the line feed and takes the rest of the buffer.
         If xc = 0 Then xc = Len(sbuf) + 1
-        tempstring2 = Microsoft.VisualBasic.Left(sbuf, xc - 1)
+        entryURL = Microsoft.VisualBasic.Left(sbuf, xc - 1)
         sbuf = Mid(sbuf, xc + 1)
         ' A "[LINK]" entry replaces the promo link and ends parsing, so entries after it are
         ' ignored.
-        If InStr(tempstring, "[LINK]") <> 0 Then GoTo newsitelink
+        If InStr(entryName, "[LINK]") <> 0 Then GoTo newsitelink
 
         ' Grows the array once more than 101 entries arrive.
         If xc2 > UBound(channels) Then
             ReDim Preserve channels(xc2)
         End If
 
-        ListBox1.Items.Add(Trim(tempstring))
-        channels(xc2) = Trim(tempstring2)
+        ListBox1.Items.Add(Trim(entryName))
+        channels(xc2) = Trim(entryURL)
 
         xc2 += 1
         GoTo nextchan
 newsitelink:
         ' Mid from 7 drops six characters, which is the "[LINK]" tag when it leads the name.
-        tempstring = Mid(tempstring, 7)
-        LinkLabel1.Text = tempstring
+        entryName = Mid(entryName, 7)
+        LinkLabel1.Text = entryName
         LinkLabel1.Links.Clear()
-        LinkLabel1.Links.Add(0, LinkLabel1.Text.Length, tempstring2)
+        LinkLabel1.Links.Add(0, LinkLabel1.Text.Length, entryURL)
 
     End Sub
 
