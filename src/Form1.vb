@@ -155,13 +155,6 @@ newsitelink:
     Public Function FetchURL(ByVal SomeURL As String) As String
         Dim MyHTTPWReq As System.Net.HttpWebRequest
         Dim MyData As String = Nothing
-        Dim ErrMsg, buffer As String
-        Dim calltotal As Long
-
-        ErrMsg = ""
-
-        calltotal = 0
-        buffer = ""
 
         Try
             MyHTTPWReq = WebRequest.Create(SomeURL) ' Create the request.  
@@ -175,7 +168,6 @@ newsitelink:
                 End Using
             End Using
         Catch ex As Exception
-            ErrMsg = ex.Message
         End Try
 
         Return MyData
